@@ -1,0 +1,19 @@
+Namespace Cylaza.Sysatro.CAS.Core
+
+    ''' <summary>One row of the application log (table app_log): what was changed, before and after.</summary>
+    Public Class ApplogDto
+        Public Property APC_MODULE As String
+        Public Property APC_DOCNO As String
+        Public Property APD_DOCDATE As Date
+        Public Property APC_TYPE As String
+        Public Property APC_BEFORE As String
+        Public Property APC_ACTION As String
+        Public Property APC_AFTER As String
+        Public Property PT_NO As String
+        Public Property US_CODE As String
+        Public Property CREATED_US_CODE As String
+        Public Property apc_mhcode As String
+        Public Property APC_REASON As String
+    End Class
+
+End Namespace
