@@ -24,7 +24,7 @@ Public Class GenFunction
 
     ''' <summary>Registers the script to run in the browser after a full or an async postback: at the form's end when isStartupScript, else at its start.</summary>
     Public Sub RunScript(page As Page, script As String, isStartupScript As Boolean)
-        Dim key As String = Date.Now.ToString("yyyyMMddHHmmssfff") & Guid.NewGuid().ToString("N")
+        Dim key As String = Guid.NewGuid().ToString("N")
         If isStartupScript Then
             ScriptManager.RegisterStartupScript(page, page.GetType(), key, script, True)
         Else
