@@ -100,7 +100,7 @@ Partial Class Billing_BillPettyCash
         If dt.Rows.Count > 0 Then
             Dim userCode As String
             ddlMode.SelectedValue = IIf(IsDBNull(dt.Rows(0).Item("Pcc_Type")), "", dt.Rows(0).Item("Pcc_Type").ToString())
-            txtAmount.Value = FormatNumber(IIf(IsDBNull(dt.Rows(0).Item("Pcn_Amount").ToString()), 0, dt.Rows(0).Item("Pcn_Amount").ToString()), Convert.ToInt32(_decimalCount), TriState.UseDefault, TriState.UseDefault, TriState.False)
+            txtAmount.Value = FormatNumber(IIf(IsDBNull(dt.Rows(0).Item("Pcn_Amount")), 0, dt.Rows(0).Item("Pcn_Amount").ToString()), Convert.ToInt32(_decimalCount), TriState.UseDefault, TriState.UseDefault, TriState.False)
             txtDescription.Value = IIf(IsDBNull(dt.Rows(0).Item("Pcc_Desc")), "", dt.Rows(0).Item("Pcc_Desc").ToString())
             lblDate.InnerText = IIf(IsDBNull(dt.Rows(0).Item("Pcd_Date")), "", dt.Rows(0).Item("Pcd_Date").ToString())
             lblPettyNo.InnerText = IIf(IsDBNull(dt.Rows(0).Item("Pc_No")), "", dt.Rows(0).Item("Pc_No").ToString())
