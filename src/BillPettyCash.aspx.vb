@@ -252,14 +252,14 @@ Partial Class Billing_BillPettyCash
     End Function
 
     Private Sub ClearData()
-        ddlMode.SelectedValue = CStr(0)
+        ddlMode.SelectedValue = "0"
         txtAmount.Value = ""
         txtDescription.InnerText = ""
 
     End Sub
 
     Private Sub RunScript(ByVal Script As String)
-        ScriptManager.RegisterClientScriptBlock(Me, Me.[GetType](), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
+        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500)), Script, True)
     End Sub
 #End Region
 
