@@ -1,4 +1,4 @@
-''' <summary>The petty cash page's jobs, as a signed-in browser does them.</summary>
+''' <summary>What a signed-in user does on the petty cash page, as the browser sends it.</summary>
 Public Class PettyCashPageTests
 
     Private Shared Function Count(sql As String, ParamArray nameValues() As Object) As Integer
